@@ -120,10 +120,11 @@ Public Class Export_DGV_to_csv
                         For c As Integer = 0 To columnCount
                             outputFile.Write(TEXT_Separator)
                             ' An empty cell becomes an empty quoted field, "", so every line keeps
-                            ' the same field count as the header.
+                            ' the same field count as the header. A TEXT_Separator inside a value is
+                            ' doubled, so quotes, separators and line breaks stay inside the field.
                             If row.Cells(c).Value IsNot Nothing Then
                                 cellString = row.Cells(c).Value.ToString()
-                                outputFile.Write(cellString)
+                                outputFile.Write(cellString.Replace(TEXT_Separator, TEXT_Separator & TEXT_Separator))
                             Else
                                 outputFile.Write(String.Empty)
                             End If

@@ -11,13 +11,14 @@ Public Class ExportTests
         Dim grid As DataGridView = MainFormGrid()
         grid.Rows.Add("11836", "75")
         grid.Rows.Add("12188", Nothing)
+        grid.Rows.Add("12226 ""V""", "68,5")
         Dim fileName As String = Path.Combine(Path.GetTempPath(), "export_test.csv")
         File.WriteAllText(fileName, "an old file, longer than the export that replaces it" & New String("x"c, 200))
 
         Dim csv As New Export_DGV_to_csv(grid, fileName)
 
         Assert.True(csv.Export_OK)
-        Dim expected As String = String.Join(Environment.NewLine, {"""Freq"",""Level""", """11836"",""75""", """12188"",""""", ""})
+        Dim expected As String = String.Join(Environment.NewLine, {"""Freq"",""Level""", """11836"",""75""", """12188"",""""", """12226 """"V"""""",""68,5""", ""})
         Assert.Equal(Encoding.UTF8.GetPreamble().Concat(Encoding.UTF8.GetBytes(expected)).ToArray(), File.ReadAllBytes(fileName))
     End Sub
 
