@@ -49,7 +49,8 @@ Public Class get_Help
                 ' Shell execution opens the file in whatever viewer is associated with its
                 ' extension.
                 psi.UseShellExecute = True
-                Dim process1 As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+                Using process1 As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+                End Using
             Else
                 If is_Language_German_Active() = True Then
                     MessageBox.Show(FileName, "Fehler: Datei kann nicht geöffnet werden!", MessageBoxButtons.OK)
