@@ -50,7 +50,7 @@ Public Class Export_DGV_to_csv
             ' is shown and Export_OK stays False.
             If Not (FileName Is Nothing) AndAlso (FileName.Length > 4) Then
                 ' file.csv
-                If kill_old_File((FileName), False) = True Then
+                If kill_old_File(FileName, False) = True Then
                     ' The old file is deleted first. If that fails, nothing is written.
                     ' Encoding.UTF8 makes the StreamWriter start the file with a byte order mark.
                     _Export_OK = ExportDataGrid_To_CSV_File(dgv, FileName, System.Text.Encoding.UTF8, COLUMN_Separator, TEXT_Separator)
@@ -97,10 +97,10 @@ Public Class Export_DGV_to_csv
                     ' separator follow every field except the last, whose closing quote is written
                     ' after the loop.
                     outputFile.Write(TEXT_Separator)
-                    If dGridView.Columns(c).HeaderText.ToString Is Nothing Then
+                    If dGridView.Columns(c).HeaderText Is Nothing Then
                         outputFile.Write(String.Empty)
                     Else
-                        outputFile.Write(dGridView.Columns(c).HeaderText.ToString())
+                        outputFile.Write(dGridView.Columns(c).HeaderText)
                     End If
                     If (c < dGridView.Columns.Count - 1) Then
                         outputFile.Write(TEXT_Separator)
