@@ -79,7 +79,7 @@ Public Class Export_DGV_to_csv
                                                     ByVal COLUMN_Separator As String,
                                                     ByVal TEXT_Separator As String) As Boolean
 
-        Dim fileCVS_OK As Boolean = False
+        Dim fileCSV_OK As Boolean = False
         Dim cellString As String = String.Empty
         Dim columnCount As Integer
 
@@ -128,7 +128,7 @@ Public Class Export_DGV_to_csv
                             Else
                                 outputFile.Write(String.Empty)
                             End If
-                            If (c < columnCount) Then                       ' In last line you will Not need the two following expressions
+                            If (c < columnCount) Then                       ' In the last column you will not need the two following expressions
                                 outputFile.Write(TEXT_Separator)
                                 outputFile.Write(COLUMN_Separator)
                             End If
@@ -141,10 +141,10 @@ Public Class Export_DGV_to_csv
 
             ' Success is judged only by the file existing once the writer is closed.
             If File.Exists(Filename) = True Then
-                fileCVS_OK = True
+                fileCSV_OK = True
             End If
 
-            Return fileCVS_OK
+            Return fileCSV_OK
 
         Catch ex As IOException
             MessageBox.Show(ex.Message, "Info - IO-Exception", MessageBoxButtons.OK)
